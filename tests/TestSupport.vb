@@ -1,0 +1,47 @@
+''' <summary>
+''' What the tests share: a drives file of each test's own for the mpr.dll stand-in, reading a
+''' remembered connection back, and answering the message boxes that the form shows.
+''' </summary>
+Module TestSupport
+    Public Const MDrive As String = "\\college.example\dfs01\services\mdrive"
+
+    Private Declare Function WNetGetConnection Lib "mpr.dll" Alias "WNetGetConnectionA" (ByVal lpLocalName As String, ByVal lpRemoteName As System.Text.StringBuilder, ByRef lpnLength As Integer) As Integer
+    Private Declare Function WNetGetUser Lib "mpr.dll" Alias "WNetGetUserA" (ByVal lpName As String, ByVal lpUserName As System.Text.StringBuilder, ByRef lpnLength As Integer) As Integer
+
+    Public Sub UseNewDrivesFile()
+        Environment.SetEnvironmentVariable("MPR_DRIVES", IO.Path.GetTempFileName())
+    End Sub
+
+    ''' <summary>
+    ''' "remote user" of the connection remembered for LocalName, or Nothing when there is none.
+    ''' </summary>
+    Public Function Remembered(ByVal LocalName As String) As String
+        Dim RemoteName As New System.Text.StringBuilder(260)
+        Dim UserName As New System.Text.StringBuilder(260)
+        Dim Length As Integer = 260
+        If WNetGetConnection(LocalName, RemoteName, Length) <> 0 Then Return Nothing
+        Length = 260
+        WNetGetUser(LocalName, UserName, Length)
+        Return RemoteName.ToString() & " " & UserName.ToString()
+    End Function
+
+    ''' <summary>
+    ''' Runs Action and returns the text of each message box that it shows, closing each one.
+    ''' </summary>
+    Public Function MessagesShownBy(ByVal Action As Action) As List(Of String)
+        Dim Shown As New List(Of String)
+        Using Answer As New Timer With {.Interval = 50}
+            AddHandler Answer.Tick, Sub()
+                                        For Each Box As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            If Box.GetType().Name = "MessageBoxForm" Then
+                                                Shown.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+                                                Box.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            Answer.Start()
+            Action()
+        End Using
+        Return Shown
+    End Function
+End Module
