@@ -127,7 +127,7 @@ ErrorHandler:
             Case ERROR_CANCEL_VIOLATION : WnetError = "Cancel Violation"
             Case ERROR_CANNOT_OPEN_PROFILE : WnetError = "Cannot Open Profile"
             Case ERROR_DEVICE_ALREADY_REMEMBERED : WnetError = "Device already remembered"
-            Case ERROR_EXTENDED_ERROR : WnetError = "Device already remembered"
+            Case ERROR_EXTENDED_ERROR : WnetError = "Extended Error"
             Case ERROR_INVALID_PASSWORD : WnetError = "Invalid Password"
             Case ERROR_NO_NET_OR_BAD_PATH : WnetError = "Could not find the specified device"
             Case ERROR_NO_NETWORK : WnetError = "No Network Present"
