@@ -5,7 +5,6 @@
 Module TestSupport
     Public Const MDrive As String = "\\college.example\dfs01\services\mdrive"
 
-    Private Declare Function WNetGetConnection Lib "mpr.dll" Alias "WNetGetConnectionA" (ByVal lpLocalName As String, ByVal lpRemoteName As System.Text.StringBuilder, ByRef lpnLength As Integer) As Integer
     Private Declare Function WNetGetUser Lib "mpr.dll" Alias "WNetGetUserA" (ByVal lpName As String, ByVal lpUserName As System.Text.StringBuilder, ByRef lpnLength As Integer) As Integer
 
     Public Sub UseNewDrivesFile()
@@ -16,13 +15,12 @@ Module TestSupport
     ''' "remote user" of the connection remembered for LocalName, or Nothing when there is none.
     ''' </summary>
     Public Function Remembered(ByVal LocalName As String) As String
-        Dim RemoteName As New System.Text.StringBuilder(260)
+        Dim RemoteName As String = Nothing
+        If Not WmiStandIn.MappedDrives().TryGetValue(LocalName, RemoteName) Then Return Nothing
         Dim UserName As New System.Text.StringBuilder(260)
-        Dim Length As Integer = 260
-        If WNetGetConnection(LocalName, RemoteName, Length) <> 0 Then Return Nothing
-        Length = 260
+        Dim Length As Integer = UserName.Capacity
         WNetGetUser(LocalName, UserName, Length)
-        Return RemoteName.ToString() & " " & UserName.ToString()
+        Return RemoteName & " " & UserName.ToString()
     End Function
 
     ''' <summary>
