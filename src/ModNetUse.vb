@@ -21,7 +21,7 @@ Module ModNetUse
 
     Public rc As Integer 'return code
     Public RemoteName As String
-    Public lpNetResourse As NETRESOURCE
+    Public lpNetResource As NETRESOURCE
 
     Private Const NO_ERROR As Short = 0
 
@@ -64,12 +64,12 @@ Module ModNetUse
         ' Cleared first so that, after the call, ErrorNum = 0 means the connection was made.
         ErrorNum = 0
         ErrorMsg = ""
-        lpNetResourse.dwType = RESOURCETYPE_DISK
-        lpNetResourse.lpLocalName = LocalName + Chr(0)
+        lpNetResource.dwType = RESOURCETYPE_DISK
+        lpNetResource.lpLocalName = LocalName + Chr(0)
 
-        lpNetResourse.lpRemoteName = RemoteName + Chr(0)
+        lpNetResource.lpRemoteName = RemoteName + Chr(0)
 
-        lpNetResourse.lpProvider = Chr(0)
+        lpNetResource.lpProvider = Chr(0)
         Dim MyPassword As String = Password & Chr(0)
         Dim MyUsername As String
         If InStr(1, UCase(Username), UCase("@college.example")) = 0 And InStr(1, UCase(Username), UCase("campus-dm\")) = 0 Then
@@ -80,7 +80,7 @@ Module ModNetUse
 
         ' CONNECT_UPDATE_PROFILE makes Windows remember the mapping for later logons. Any nonzero
         ' return is reported through ErrorNum and ErrorMsg instead of being raised.
-        rc = WNetAddConnection2(lpNetResourse, MyPassword, MyUsername, CONNECT_UPDATE_PROFILE)
+        rc = WNetAddConnection2(lpNetResource, MyPassword, MyUsername, CONNECT_UPDATE_PROFILE)
         If rc <> 0 Then
             GoTo ErrorHandler
         End If
