@@ -81,7 +81,7 @@ Module ModNetUse
         ' CONNECT_UPDATE_PROFILE makes Windows remember the mapping for later logons. Any nonzero
         ' return is reported through ErrorNum and ErrorMsg instead of being raised.
         rc = WNetAddConnection2(lpNetResource, MyPassword, MyUsername, CONNECT_UPDATE_PROFILE)
-        If rc <> 0 Then
+        If rc <> NO_ERROR Then
             GoTo ErrorHandler
         End If
 
@@ -99,7 +99,7 @@ ErrorHandler:
         ' The same flag here also removes the remembered mapping. ForceOff converts True to -1,
         ' and any nonzero value asks Windows to disconnect even with open files.
         rc = WNetCancelConnection2(Name & Chr(0), CONNECT_UPDATE_PROFILE, ForceOff)
-        If rc <> 0 Then
+        If rc <> NO_ERROR Then
             GoTo ErrorHandler
         End If
 
