@@ -26,7 +26,7 @@ Friend Class Form1
         ModNetUse.Connect("\\college.example\dfs01\services\mdrive", "M:", Username.Text, PW.Text)
 
         ' Both 0 and 85 are reported as success; any other value shows ErrorMsg.
-        If Not (rc = 0) And Not (rc = 85) Then
+        If Not (rc = 0) And Not (rc = ERROR_ALREADY_ASSIGNED) Then
             MsgBox(ErrorMsg)
         Else
             MsgBox("Completed Successfully")
@@ -37,7 +37,7 @@ Friend Class Form1
 
 
         ' Same rule as for connecting: 0 and 85 count as success.
-        If Not (rc = 0) And Not (rc = 85) Then
+        If Not (rc = 0) And Not (rc = ERROR_ALREADY_ASSIGNED) Then
             MsgBox(ErrorMsg)
         Else
             MsgBox("M Drive Successfully disconnected")

@@ -36,7 +36,7 @@ Public Class ModNetUseTests
         ModNetUse.Connect(MDrive, "M:", "jsmith", "secret")
         Assert.Equal(0, ModNetUse.ErrorNum)
         ModNetUse.Connect(MDrive, "M:", "other", "secret")
-        Assert.Equal(85, ModNetUse.ErrorNum)
+        Assert.Equal(ModNetUse.ERROR_ALREADY_ASSIGNED, ModNetUse.ErrorNum)
         Assert.Equal("Already Assigned.", ModNetUse.ErrorMsg)
         Assert.Equal(MDrive & " jsmith@college.example", Remembered("M:"))
     End Sub
