@@ -61,7 +61,7 @@ Friend Class Form1
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Select Case KeyAscii
             ' Pressing Enter in the password box connects, the same as the Connect button.
-            Case 13
+            Case System.Windows.Forms.Keys.Return
                 ConnectNetworkDrive()
         End Select
         eventArgs.KeyChar = Chr(KeyAscii)

@@ -27,7 +27,7 @@ Public Class Form1Tests
             Form.Username.Text = "jsmith"
             Form.PW.Text = "secret"
             Dim OnKeyPress As MethodInfo = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
-            Assert.Equal({"Completed Successfully"}, MessagesShownBy(Sub() OnKeyPress.Invoke(Form.PW, {New KeyPressEventArgs(ChrW(13))})))
+            Assert.Equal({"Completed Successfully"}, MessagesShownBy(Sub() OnKeyPress.Invoke(Form.PW, {New KeyPressEventArgs(ChrW(Keys.Return))})))
             Assert.Equal(MDrive & " jsmith@college.example", Remembered("M:"))
 
             Form.Username.Text = "other"
